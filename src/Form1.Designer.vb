@@ -179,6 +179,7 @@ Partial Class Form1
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(715, 524)
         Me.Controls.Add(Me.ListBox2)
+        Me.Controls.Add(Me.Button5)
         Me.Controls.Add(Me.AxWindowsMediaPlayer1)
         Me.Controls.Add(Me.ListBox1)
         Me.Controls.Add(Me.PictureBox1)
@@ -187,7 +188,6 @@ Partial Class Form1
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.ListView1)
         Me.Controls.Add(Me.Button4)
-        Me.Controls.Add(Me.Button5)
         Me.Controls.Add(Me.keyWord)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.Button2)
