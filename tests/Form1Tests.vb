@@ -114,6 +114,7 @@ Public Class Form1Tests
     <Fact>
     Sub DetailsFillSongInfo()
         Using form = StartForm()
+            Assert.Same(form.Button5, form.GetChildAtPoint(form.Button5.Location + New Drawing.Size(5, 5)))
             form.ListView1.Items(0).Selected = True
             form.Button5.PerformClick()
             Using info = Application.OpenForms.OfType(Of songInfo)().Single()
