@@ -156,7 +156,7 @@ Partial Class Form1
         '
         Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Items.AddRange(New Object() {"云音乐飙升榜", "云音乐新歌榜", "云音乐新歌榜", "云音乐热歌榜", "云音乐电音榜", "云音乐嘻哈榜", "英国Q杂志中文版周榜", "电竞音乐榜", "云音乐新电力榜", "云音乐ACG音乐榜", "云音乐古典音乐榜", "UK排行榜周榜", "美国Billboard周榜", "Beatport全球电子舞曲榜", "法国 NRJ Vos Hits 周榜", "KTV唛榜", "iTunes榜", "日本Oricon周榜", "Hit FM Top榜", "台湾Hito排行榜", "中国TOP排行榜（港台榜）", "中国TOP排行榜（内地榜）", "香港电台中文歌曲龙虎榜", "中国嘻哈榜"})
+        Me.ComboBox1.Items.AddRange(New Object() {"云音乐飙升榜", "云音乐新歌榜", "云音乐原创榜", "云音乐热歌榜", "云音乐电音榜", "云音乐嘻哈榜", "英国Q杂志中文版周榜", "电竞音乐榜", "云音乐新电力榜", "云音乐ACG音乐榜", "云音乐古典音乐榜", "UK排行榜周榜", "美国Billboard周榜", "Beatport全球电子舞曲榜", "法国 NRJ Vos Hits 周榜", "KTV唛榜", "iTunes榜", "日本Oricon周榜", "Hit FM Top榜", "台湾Hito排行榜", "中国TOP排行榜（港台榜）", "中国TOP排行榜（内地榜）", "香港电台中文歌曲龙虎榜", "中国嘻哈榜"})
         Me.ComboBox1.Location = New System.Drawing.Point(357, 14)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(147, 25)

@@ -58,39 +58,42 @@ Public Class Form1
         '--下载
         stRespones = hwp.GetResponseStream
         st = New System.IO.FileStream(filePath & fileName, FileMode.Create)
-        ' This is the first read; the loop ends when Read returns 0 at the end of the stream.
-        intCurSize = stRespones.Read(bytBuffer, 0, bytBuffer.Length)
-
-        '--下载中
-        Do While intCurSize > 0
-            '--写入文件
-            st.Write(bytBuffer, 0, intCurSize)
-            '--间隔时间
-            intDiff = DateDiff(DateInterval.Second, datLast, Now())
-            '--块大小
-            lngCurSize += intCurSize
-            ' lngCurSize is the running total, while lngNet counts only the bytes since the last
-            ' title update.
-            lngNet += intCurSize
-            '--下载速度
-            If intDiff >= 1 Then
-                ' This runs only after at least one second has passed, so intDiff is never zero
-                ' here. Example: 300000 bytes over 1 s shows 293 k/s, and 5242880 bytes shows as 5
-                ' MB.
-                Me.Text = "网易云音乐 | 下载进度 " & CInt(lngNet / intDiff / 1024) & "（k/s） " & Math.Round(lngCurSize / 1024 / 1024, 2) & "/" & Math.Round(lngSize / 1024 / 1024, 2) & "（MB）"
-                datLast = Now()
-                ' Resetting here starts the next speed window.
-                lngNet = 0
-            End If
-            '--释放控制权
-            Application.DoEvents()
-            ' DoEvents keeps the form responsive, so other handlers can run while the shared
-            ' download fields are still in use.
+        Try
+            ' This is the first read; the loop ends when Read returns 0 at the end of the stream.
             intCurSize = stRespones.Read(bytBuffer, 0, bytBuffer.Length)
-        Loop
-        '--关闭连接
-        st.Close()
-        stRespones.Close()
+
+            '--下载中
+            Do While intCurSize > 0
+                '--写入文件
+                st.Write(bytBuffer, 0, intCurSize)
+                '--间隔时间
+                intDiff = DateDiff(DateInterval.Second, datLast, Now())
+                '--块大小
+                lngCurSize += intCurSize
+                ' lngCurSize is the running total, while lngNet counts only the bytes since the last
+                ' title update.
+                lngNet += intCurSize
+                '--下载速度
+                If intDiff >= 1 Then
+                    ' This runs only after at least one second has passed, so intDiff is never zero
+                    ' here. Example: 300000 bytes over 1 s shows 293 k/s, and 5242880 bytes shows as 5
+                    ' MB.
+                    Me.Text = "网易云音乐 | 下载进度 " & CInt(lngNet / intDiff / 1024) & "（k/s） " & Math.Round(lngCurSize / 1024 / 1024, 2) & "/" & Math.Round(lngSize / 1024 / 1024, 2) & "（MB）"
+                    datLast = Now()
+                    ' Resetting here starts the next speed window.
+                    lngNet = 0
+                End If
+                '--释放控制权
+                Application.DoEvents()
+                ' DoEvents keeps the form responsive, so other handlers can run while the shared
+                ' download fields are still in use; Button4_Click keeps Button4 off until then.
+                intCurSize = stRespones.Read(bytBuffer, 0, bytBuffer.Length)
+            Loop
+        Finally
+            '--关闭连接
+            st.Close()
+            stRespones.Close()
+        End Try
     End Sub
     Private Function ToFileNamePart(ByVal text As String) As String
         ' Nothing passes through unchanged; each invalid file-name character becomes "_".
@@ -326,7 +329,10 @@ Public Class Form1
         Dim sng As List(Of Song) = JsonConvert.DeserializeObject(Of List(Of Song))(jObject("songs").ToString())
 
         ListView1.Focus()
+        ' A second click during the download's DoEvents would start another over the same fields.
+        Button4.Enabled = False
         FileDownLoad(sng(0).mp3Url, sng(0).name, sng(0).artists(0).name)
+        Button4.Enabled = True
 
         ' The song is added only after FileDownLoad returns, so it appears only once the file has
         ' been written and closed.

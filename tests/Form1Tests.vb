@@ -140,6 +140,31 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Sub DownloadIgnoresAClickWhileItRuns()
+        Dim saved = Path.Combine(Application.StartupPath, "Either_Or-North Road.mp3")
+        File.Delete(saved)
+        Using form = StartForm(), clickAgain As New Timer With {.Interval = 1}
+            ' Once the file is open, a click on another song comes in through the download's DoEvents.
+            AddHandler clickAgain.Tick, Sub()
+                                            If Not File.Exists(saved) Then Return
+                                            clickAgain.Stop()
+                                            form.ListView1.SelectedItems.Clear()
+                                            form.ListView1.Items(0).Selected = True
+                                            form.Button4.PerformClick()
+                                        End Sub
+            form.ListView1.Items(1).Selected = True
+            clickAgain.Start()
+            form.Button4.PerformClick()
+            Assert.False(clickAgain.Enabled)
+            Using client As New Net.WebClient()
+                Assert.Equal(client.DownloadData("http://music.163.com/song/media/outer/url?id=2.mp3"), File.ReadAllBytes(saved))
+            End Using
+            Assert.Equal({"Either/Or"}, form.ListBox2.Items.Cast(Of String)())
+            Assert.True(form.Button4.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Sub SearchPagesByOffsetFromPageAndLimit()
         Dim params As New Hashtable From {{"keyWord", "love"}, {"limit", 3}, {"page", 2}}
         Dim songs = JObject.Parse(NetCloudMusicApi.MusicApi("search", params))("result")("songs")
