@@ -129,22 +129,9 @@ Public Class Form1Tests
     Sub DownloadWritesTheSongBesideTheProgram()
         Dim saved = Path.Combine(Application.StartupPath, "Either_Or-North Road.mp3")
         File.Delete(saved)
-        Using form = StartForm()
-            form.ListView1.Items(1).Selected = True
-            form.Button4.PerformClick()
-            Using client As New Net.WebClient()
-                Assert.Equal(client.DownloadData("http://music.163.com/song/media/outer/url?id=2.mp3"), File.ReadAllBytes(saved))
-            End Using
-            Assert.Equal({"Either/Or"}, form.ListBox2.Items.Cast(Of String)())
-        End Using
-    End Sub
-
-    <Fact>
-    Sub DownloadIgnoresAClickWhileItRuns()
-        Dim saved = Path.Combine(Application.StartupPath, "Either_Or-North Road.mp3")
-        File.Delete(saved)
         Using form = StartForm(), clickAgain As New Timer With {.Interval = 1}
-            ' Once the file is open, a click on another song comes in through the download's DoEvents.
+            ' Once the file is open, a click on another song comes in through the download's DoEvents
+            ' and is ignored.
             AddHandler clickAgain.Tick, Sub()
                                             If Not File.Exists(saved) Then Return
                                             clickAgain.Stop()
