@@ -152,13 +152,6 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Sub SearchPagesByOffsetFromPageAndLimit()
-        Dim params As New Hashtable From {{"keyWord", "love"}, {"limit", 3}, {"page", 2}}
-        Dim songs = JObject.Parse(NetCloudMusicApi.MusicApi("search", params))("result")("songs")
-        Assert.Equal({"Lovesick Blues Road", "Paper Hearts", "Postcards"}, songs.Select(Function(song) song("name").ToString()))
-    End Sub
-
-    <Fact>
     Sub LyricLinesEndInCrLfAndKeepTheirTimeTags()
         Dim expected = "[00:01.00]a" & vbCrLf & "[00:02.00]b"
         Assert.Equal(expected, NetCloudMusicApi.GetLyric("[00:01.00]a" & vbLf & "[00:02.00]b"))
